@@ -1,0 +1,32 @@
+' Stand-ins for the date picker and the windows of Telerik UI for ASP.NET AJAX, which no registry here
+' serves. RadDatePicker is a date input whose SelectedDate is the date entered, or Nothing; RadWindow
+' and RadWindowManager render nothing.
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
+
+Public Class RadDatePicker
+    Inherits TextBox
+
+    Public Sub New()
+        TextMode = TextBoxMode.Date
+    End Sub
+
+    Public Property SelectedDate As Date?
+        Get
+            Dim value As Date
+            If Date.TryParse(Text, value) Then Return value
+            Return Nothing
+        End Get
+        Set(ByVal value As Date?)
+            Text = If(value.HasValue, value.Value.ToString("yyyy-MM-dd"), String.Empty)
+        End Set
+    End Property
+End Class
+
+Public Class RadWindow
+    Inherits Control
+End Class
+
+Public Class RadWindowManager
+    Inherits Control
+End Class
