@@ -90,6 +90,7 @@ Partial Class Apps_Forms_Registrants
 
         If objSearch.ShowAdvancedOptions Then
             btnlAdvancedOptions.Text = "Hide Advanced Options"
+            btnlAdvancedOptions.CommandArgument = "hide"
             trwAdvancedOptions.Visible = True
 
             'Advanced Options

@@ -1,15 +1,11 @@
 ' Stand-ins for the date picker and the windows of Telerik UI for ASP.NET AJAX, which no registry here
-' serves. RadDatePicker is a date input whose SelectedDate is the date entered, or Nothing; RadWindow
+' serves. RadDatePicker is a text box whose SelectedDate is the date typed in it, or Nothing; RadWindow
 ' and RadWindowManager render nothing.
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
 Public Class RadDatePicker
     Inherits TextBox
-
-    Public Sub New()
-        TextMode = TextBoxMode.Date
-    End Sub
 
     Public Property SelectedDate As Date?
         Get
