@@ -12,6 +12,15 @@ Public Class Browser
     Public Url As String
     Public Html As String
 
+    ''' <summary>
+    ''' A new session on the registrant search.
+    ''' </summary>
+    Public Shared Function Opened() As Browser
+        Dim b As New Browser()
+        b.Open(Registrants)
+        Return b
+    End Function
+
     Public Function Open(ByVal path As String) As String
         Return Show(client.GetAsync("http://127.0.0.1:8080" & path).Result)
     End Function

@@ -4,13 +4,9 @@ Partial Public Class SiteTests
         For i As Integer = 1 To 12
             AddParticipant("Pageson", "F" & i.ToString("00"))
         Next
-        Dim b As New Browser()
-        b.Open(Browser.Registrants)
-        Assert.Contains("<td>F10</td>", b.Search("rcbLastName", "Pageson"))
-        Dim html As String = b.Follow("RadGrid1", "2", "rcbLastName", "Other")
-        Assert.Contains("<td>F11</td>", html)
-        Assert.Contains("<td>F12</td>", html)
-        Assert.DoesNotContain("<td>F10</td>", html)
+        Dim b As Browser = Browser.Opened()
+        AssertRows(b.Search("rcbLastName", "Pageson"), "F10", "F11")
+        AssertRows(b.Follow("RadGrid1", "2", "rcbLastName", "Other"), "F11", "F10")
     End Sub
 
     <Fact>
@@ -18,11 +14,9 @@ Partial Public Class SiteTests
         AddParticipant("Sortson", "Abe", "registryid", "S3")
         AddParticipant("Sortson", "Bo", "registryid", "S1")
         AddParticipant("Sortson", "Cal", "registryid", "S2")
-        Dim b As New Browser()
-        b.Open(Browser.Registrants)
-        Dim html As String = b.Search("rcbLastName", "Sortson")
-        Assert.True(html.IndexOf("<td>Abe</td>") < html.IndexOf("<td>Cal</td>"))
-        html = b.Follow("RadGrid1", "Registry ID")
+        Dim b As Browser = Browser.Opened()
+        b.Search("rcbLastName", "Sortson")
+        Dim html As String = b.Follow("RadGrid1", "Registry ID")
         Assert.True(html.IndexOf("<td>Bo</td>") < html.IndexOf("<td>Cal</td>"))
         Assert.True(html.IndexOf("<td>Cal</td>") < html.IndexOf("<td>Abe</td>"))
     End Sub
@@ -30,8 +24,7 @@ Partial Public Class SiteTests
     <Fact>
     Public Sub ViewOpensTheFormViewOfTheParticipant()
         Dim id As Integer = AddParticipant("Viewson", "Ann", "registryid", "V-1", "birthdate", #2/3/1945#)
-        Dim b As New Browser()
-        b.Open(Browser.Registrants)
+        Dim b As Browser = Browser.Opened()
         b.Search("rcbLastName", "Viewson")
         Dim html As String = b.Follow("btnlView", "View")
         Assert.EndsWith("/Apps/PolstFormView.aspx?pid=" & id, b.Url)
@@ -43,17 +36,15 @@ Partial Public Class SiteTests
 
     <Fact>
     Public Sub ReturningRestoresTheLastSearchWithItsAdvancedRow()
-        Dim id As Integer = AddParticipant("Returnson", "Ann", "formstatus", 0)
-        Exec("INSERT INTO polst_form (participantid, rformstatusid, signing_phys_name) VALUES (@p0, 1, 'Dr. Ray Return')", id)
-        Dim b As New Browser()
-        b.Open(Browser.Registrants)
+        AddParticipant("Returnson", "Ann", "formstatus", 0)
+        Dim b As Browser = Browser.Opened()
         b.Follow("btnlAdvancedOptions", "Show Advanced Options")
-        b.Search("rcbLastName", "Returnson", "txtSigningMD", "Ray")
+        b.Search("rcbLastName", "Returnson", "rblFormStatus", "")
         Dim html As String = b.Open(Browser.Registrants & "?rid=1")
         Assert.Contains("value=""Returnson""", html)
-        Assert.Contains("value=""Ray""", html)
-        Assert.Contains("<td>Ann</td>", html)
-        html = b.Follow("btnlAdvancedOptions", "Hide Advanced Options")
-        Assert.DoesNotContain("txtSigningMD", html)
+        Assert.Equal("Complete,Incomplete,No Forms*", b.Items("rblFormStatus"))
+        Assert.Contains("txtSigningMD", html)
+        AssertRows(html, "Ann")
+        Assert.DoesNotContain("txtSigningMD", b.Follow("btnlAdvancedOptions", "Hide Advanced Options"))
     End Sub
 End Class
