@@ -30,7 +30,7 @@ Partial Public Class SiteTests
         Assert.EndsWith("/Apps/PolstFormView.aspx?pid=" & id, b.Url)
         Assert.Contains("Ann  Viewson", html)
         Assert.Contains("V-1", html)
-        Assert.Contains("02/03/1945", html)
+        Assert.Contains("2/3/1945", html)
         Assert.Contains("href=""Registrants.aspx?rid=1"">Back to Registrants</a>", html)
     End Sub
 

@@ -4,7 +4,7 @@ Partial Public Class SiteTests
         AddParticipant("Searchson", "Ann", "middlename", "Beth", "registryid", "R-100", "city", "Salem", "state", "OR", "birthdate", #3/4/1950#)
         AddParticipant("Searchless", "Bob")
         Dim html As String = Browser.Opened().Search("rcbLastName", "Searchson")
-        For Each cell As String In {"R-100", "Searchson", "Beth", "03/04/1950", "Salem", "OR"}
+        For Each cell As String In {"R-100", "Searchson", "Beth", "3/4/1950", "Salem", "OR"}
             Assert.Contains("<td>" & cell & "</td>", html)
         Next
         Assert.Contains(">View</a>", html)
