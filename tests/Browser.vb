@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Net.Http
-Imports System.Text.RegularExpressions
 
 ''' <summary>
 ''' One user of the site that ./run test serves: a session cookie and the page last shown, whose form
