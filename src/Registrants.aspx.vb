@@ -94,11 +94,10 @@ Partial Class Apps_Forms_Registrants
             trwAdvancedOptions.Visible = True
 
             'Advanced Options
-            If Not IsNothing(objSearch.CreatedDate) AndAlso objSearch.CreatedDate <> CDate("1/1/0001 12:00:00 AM") Then rdpCreatedDate.SelectedDate = objSearch.CreatedDate
-            ' 1/1/0001 is DateTime.MinValue, the value a date keeps when Search never set it.
-            ' Skipping it here and for the created date leaves the picker empty instead of showing
-            ' year 1.
-            If Not IsNothing(objSearch.SigningPhysDate) AndAlso objSearch.SigningPhysDate <> CDate("1/1/0001 12:00:00 AM") Then rdpSigning_Phys_Date.SelectedDate = objSearch.SigningPhysDate
+            ' Date.MinValue is the value a date keeps when Search never set it. Skipping it leaves
+            ' the picker empty instead of showing year 1.
+            If Not IsNothing(objSearch.CreatedDate) AndAlso objSearch.CreatedDate <> Date.MinValue Then rdpCreatedDate.SelectedDate = objSearch.CreatedDate
+            If Not IsNothing(objSearch.SigningPhysDate) AndAlso objSearch.SigningPhysDate <> Date.MinValue Then rdpSigning_Phys_Date.SelectedDate = objSearch.SigningPhysDate
             txtSigningMD.Text = objSearch.SigningPhysName
         Else
             trwAdvancedOptions.Visible = False
