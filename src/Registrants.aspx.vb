@@ -290,7 +290,7 @@ Partial Class Apps_Forms_Registrants
                 Next
 
                 If recordCount > 0 Then
-                    e.Message = String.Format(("Items <b>1</b>-<b>{0}</b> out of <b>{1}</b>"), itemsOffset, recordCount)
+                    e.Message = String.Format("Items <b>1</b>-<b>{0}</b> out of <b>{1}</b>", itemsOffset, recordCount)
                 Else
                     e.Message = "No matches"
                 End If
@@ -346,7 +346,7 @@ Partial Class Apps_Forms_Registrants
                 Next
 
                 If recordCount > 0 Then
-                    e.Message = String.Format(("Items <b>1</b>-<b>{0}</b> out of <b>{1}</b>"), itemsOffset, recordCount)
+                    e.Message = String.Format("Items <b>1</b>-<b>{0}</b> out of <b>{1}</b>", itemsOffset, recordCount)
                 Else
                     e.Message = "No matches for last name"
                 End If
