@@ -244,8 +244,7 @@ Partial Class Apps_Forms_Registrants
     Private Sub BindGrid(ByVal objSearch As AdvancedSearchItem)
         Dim objPProvider As New ParticipantProvider()
 
-        Dim objView As DataView = objPProvider.AdvancedSearchParticipants(objSearch).DefaultView
-        RadGrid1.DataSource = objView
+        RadGrid1.DataSource = objPProvider.AdvancedSearchParticipants(objSearch).DefaultView
         RadGrid1.DataBind()
     End Sub
 
@@ -259,9 +258,8 @@ Partial Class Apps_Forms_Registrants
         Try
             Dim activeusers As DataView = SessionVars.CurrentActiveUsersNames.DefaultView
             rcbLastName.Items.Clear()
-            Dim strLookup As String = e.Text
             ' Doubling apostrophes keeps the typed text inside the RowFilter string literal.
-            strLookup = strLookup.Replace("'", "''")
+            Dim strLookup As String = e.Text.Replace("'", "''")
             Dim alternateMatchesStrings As New List(Of String)()
 
             Try
@@ -313,8 +311,7 @@ Partial Class Apps_Forms_Registrants
         Try
             Dim activeusers As DataView = SessionVars.CurrentActiveUsersNames.DefaultView
             rcbFirstName.Items.Clear()
-            Dim strLookup As String = e.Text
-            strLookup = strLookup.Replace("'", "''")
+            Dim strLookup As String = e.Text.Replace("'", "''")
             Dim alternateMatchesStrings As New List(Of String)()
 
             Try
