@@ -260,7 +260,7 @@ Partial Class Apps_Forms_Registrants
             rcbLastName.Items.Clear()
             ' Doubling apostrophes keeps the typed text inside the RowFilter string literal.
             Dim strLookup As String = e.Text.Replace("'", "''")
-            Dim alternateMatchesStrings As New List(Of String)()
+            Dim addedNames As New List(Of String)()
 
             Try
                 CurrentLastName = e.Text
@@ -281,9 +281,9 @@ Partial Class Apps_Forms_Registrants
                     Dim ci As New RadComboBoxItem(activeusers(i)("lastname").ToString())
                     ' Duplicates are dropped case-insensitively within this request only. A batch
                     ' can therefore add fewer than 20 items, and a name can repeat across batches.
-                    If alternateMatchesStrings.IndexOf(activeusers(i)("lastname").ToString().ToLower()) = -1 Then
+                    If addedNames.IndexOf(activeusers(i)("lastname").ToString().ToLower()) = -1 Then
                         rcbLastName.Items.Add(ci)
-                        alternateMatchesStrings.Add(activeusers(i)("lastname").ToString().ToLower())
+                        addedNames.Add(activeusers(i)("lastname").ToString().ToLower())
                     End If
                 Next
 
@@ -312,7 +312,7 @@ Partial Class Apps_Forms_Registrants
             Dim activeusers As DataView = SessionVars.CurrentActiveUsersNames.DefaultView
             rcbFirstName.Items.Clear()
             Dim strLookup As String = e.Text.Replace("'", "''")
-            Dim alternateMatchesStrings As New List(Of String)()
+            Dim addedNames As New List(Of String)()
 
             Try
                 ' When a last name is typed, first-name suggestions are limited to rows with
@@ -336,9 +336,9 @@ Partial Class Apps_Forms_Registrants
 
                 For i As Integer = startIndex To itemsOffset - 1 Step 1
                     Dim ci As New RadComboBoxItem(activeusers(i)("firstname").ToString())
-                    If alternateMatchesStrings.IndexOf(activeusers(i)("firstname").ToString().ToLower()) = -1 Then
+                    If addedNames.IndexOf(activeusers(i)("firstname").ToString().ToLower()) = -1 Then
                         rcbFirstName.Items.Add(ci)
-                        alternateMatchesStrings.Add(activeusers(i)("firstname").ToString().ToLower())
+                        addedNames.Add(activeusers(i)("firstname").ToString().ToLower())
                     End If
                 Next
 
