@@ -376,9 +376,9 @@ Partial Class Apps_Forms_Registrants
             lb.Text = "Hide Advanced Options"
 
             'Reset the advanced options
-            rdpCreatedDate.SelectedDate = nulDate
             ' Opening the row clears the advanced fields so values from an earlier opening are not
             ' searched again.
+            rdpCreatedDate.SelectedDate = nulDate
             rdpSigning_Phys_Date.SelectedDate = nulDate
             txtSigningMD.Text = String.Empty
         Else
